@@ -1,0 +1,192 @@
+' Logs a teacher into the school network from one form. Button1_Click checks the user name,
+' password and unit, then dials the VPN entry with rasdial and pings the server. It then maps a
+' fixed set of drive letters and writes an Explorer label for each one. Form1_Load first clears
+' all drive mappings; when the program gets command-line arguments, it fills the fields and the
+' shared sz value from them and runs the same click handler at once. After a login, Button1 reads
+' "Logout", and its next click removes the mappings, hangs up the entry and ends the process.
+Public Class Form1
+    ''' <summary>
+    ''' Unit code from the third command-line argument. "eh", "mh", "pr" or "diverse" preselects the
+    ''' matching radio button in Button1_Click; any other value leaves the user's choice alone.
+    ''' </summary>
+    Dim sz As String
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+
+        Dim t As String
+
+        ' "Logout" is only set at the end of a login, so this branch undoes that login and then
+        ' ends the process at once.
+        If Button1.Text = "Logout" Then
+            Shell("net use * /d /y", AppWinStyle.MinimizedFocus, True)
+            Shell("rasphone -h JallaRel", AppWinStyle.MinimizedFocus, True)
+            End
+        End If
+
+        ' Empty fields are rejected, and so is a user name whose third character is "-".
+        If TextBox1.Text = "" Or TextBox2.Text = "" Or Mid(TextBox1.Text, 3, 1) = "-" Then GoTo Out
+        ' Both values are pasted into space-separated command lines, and Form1_Load also splits
+        ' its arguments on spaces, so spaces and double quotes are refused.
+        If InStr(TextBox1.Text, " ") > 0 Or InStr(TextBox2.Text, " ") > 0 Or InStr(TextBox1.Text, Chr(34)) > 0 Or InStr(TextBox2.Text, Chr(34)) > 0 Then GoTo Out
+        If sz = "eh" Then RadioButton1.Checked = True
+        If sz = "mh" Then RadioButton2.Checked = True
+        If sz = "pr" Then RadioButton3.Checked = True
+        If sz = "diverse" Then RadioButton4.Checked = True
+        If RadioButton1.Checked = False And RadioButton2.Checked = False And RadioButton3.Checked = False And RadioButton4.Checked = False Then GoTo Out
+
+        ' t names the home share group and c, its first two letters, names the classes share. For
+        ' example, RadioButton4 gives t "diverse" and c "di", which becomes "eh", so classes_eh$
+        ' is used.
+        If RadioButton1.Checked = True Then t = "eh_teachers"
+        If RadioButton2.Checked = True Then t = "mh_teachers"
+        If RadioButton3.Checked = True Then t = "pr_teachers"
+        If RadioButton4.Checked = True Then t = "diverse"
+
+        Dim c As String
+
+        c = Mid(t, 1, 2)
+
+        If c = "di" Then c = "eh"
+
+
+        ' Refresh is needed because the handler blocks the UI thread while it waits on the shell
+        ' commands below.
+        Label3.ForeColor = Color.Green
+        Label3.Text = "Bitte warten..."
+        Me.Refresh()
+
+        ' Clearing old mappings first keeps the letters q to z free.
+        Shell("net use * /d /y", AppWinStyle.MinimizedFocus, True)
+        On Error GoTo Out  ' Configures error handler.
+        ' rasdial runs without waiting, so the fixed five-second sleep gives it time before the
+        ' server is pinged.
+        Shell("rasdial JallaRel " & TextBox1.Text & " " & TextBox2.Text, AppWinStyle.MinimizedFocus, False)
+        System.Threading.Thread.Sleep(5000) 'Wait 5 sec
+        If My.Computer.Network.Ping("10.0.0.5") = False Then GoTo Out
+        ' Used as alternative variable, because on error 'net use' is not possible
+        Dim letter As String
+
+        ' From here, any error, such as ChDir failing on a drive that did not map, jumps to Out1.
+        ' Out1 removes that letter and resumes at the next statement, so the remaining drives are
+        ' still tried.
+        On Error GoTo Out1  ' Configures error handler.
+
+        letter = "q"
+        ' Only this mapping passes the credentials; the later ones name none and reuse the session
+        ' this one opens to the same server.
+        Shell("Net use " & letter & ": \\10.0.0.5\teachers_eh$ /user:" & TextBox1.Text & " " & TextBox2.Text, AppWinStyle.MinimizedFocus, True)
+        ChDir(letter & ":")
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#teachers_eh$ /V _LabelFromReg /D " & Chr(34) & "Teachers EH" & Chr(34) & " /F", AppWinStyle.MinimizedFocus, False)
+        letter = "r"
+        Shell("Net use " & letter & ":  \\10.0.0.5\teachers_mh$", AppWinStyle.MinimizedFocus, True)
+        ChDir(letter & ":")
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#teachers_mh$ /V _LabelFromReg /D " & Chr(34) & "Teachers MH" & Chr(34) & " /F", AppWinStyle.MinimizedFocus, False)
+
+        letter = "s"
+        Shell("Net use " & letter & ": \\10.0.0.5\teachers_pr$", AppWinStyle.MinimizedFocus, True)
+        ChDir(letter & ":")
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#teachers_pr$ /V _LabelFromReg /D " & Chr(34) & "Teachers PR" & Chr(34) & " /F", AppWinStyle.MinimizedFocus, False)
+
+        letter = "t"
+        Shell("Net use " & letter & ":  \\10.0.0.5\teachers_all$", AppWinStyle.MinimizedFocus, True)
+        ChDir(letter & ":")
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#teachers_all$ /V _LabelFromReg /D " & Chr(34) & "Teachers All" & Chr(34) & " /F", AppWinStyle.MinimizedFocus, False)
+
+        letter = "u"
+        Shell("Net use " & letter & ": \\10.0.0.5\home_" & t & "$\" & TextBox1.Text & "\documents", AppWinStyle.MinimizedFocus, True)
+        ChDir(letter & ":")
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#home_" & t & "$#" & TextBox1.Text & "#documents /V _LabelFromReg /D " & TextBox1.Text & " /F", AppWinStyle.MinimizedFocus, False)
+
+        letter = "u"
+        ' Letter u is tried again on the share with "20" appended to the group name, e.g.
+        ' home_eh_teachers20$.
+        Shell("Net use " & letter & ": \\10.0.0.5\home_" & t & "20$\" & TextBox1.Text & "\documents", AppWinStyle.MinimizedFocus, True)
+        ChDir(letter & ":")
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#home_" & t & "20$#" & TextBox1.Text & "#documents /V _LabelFromReg /D " & TextBox1.Text & " /F", AppWinStyle.MinimizedFocus, False)
+
+        letter = "v"
+        Shell("Net use " & letter & ":  \\10.0.0.5\all", AppWinStyle.MinimizedFocus, True)
+        ChDir(letter & ":")
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#all /V _LabelFromReg /D Alle /F", AppWinStyle.MinimizedFocus, False)
+
+        letter = "w"
+        Shell("Net use " & letter & ": \\10.0.0.5\classes_" & c & "$", AppWinStyle.MinimizedFocus, True)
+        ChDir(letter & ":")
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#classes_" & c & "$ /V _LabelFromReg /D Klassen /F", AppWinStyle.MinimizedFocus, False)
+
+        letter = "x"
+        Shell("Net use " & letter & ":  \\10.0.0.5\groups$", AppWinStyle.MinimizedFocus, True)
+        ChDir(letter & ":")
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#groups$ /V _LabelFromReg /D Gruppen /F", AppWinStyle.MinimizedFocus, False)
+
+        letter = "y"
+        Shell("Net use " & letter & ": \\10.0.0.5\software", AppWinStyle.MinimizedFocus, True)
+        ChDir(letter & ":")
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#software /V _LabelFromReg /D Software /F", AppWinStyle.MinimizedFocus, False)
+
+
+        letter = "z"
+        Shell("Net use " & letter & ":  \\10.0.0.5\support$", AppWinStyle.MinimizedFocus, True)
+        ChDir(letter & ":")
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#support$ /V _LabelFromReg /D Support /F", AppWinStyle.MinimizedFocus, False)
+
+
+        ' Switches the button so that its next click takes the logout branch.
+        Button1.Text = "Logout"
+        Button1.BackColor = Color.FromName("LightSalmon")
+
+
+        Label3.Text = ""
+        Me.Refresh()
+        On Error GoTo 0   ' Turns off error trapping.
+        Exit Sub
+' Reached on bad input, a failed ping or an error while dialing; the form stays open for another
+' try.
+Out:
+        Label3.ForeColor = Color.Red
+        Label3.Text = "Fehlerhafte Eingabe oder Verbindungsproblem --> nochmals versuchen"
+        Me.Refresh()
+        Exit Sub
+Out1:
+        ' letter still holds the drive that was being mapped when the error occurred.
+        Shell("net use " & letter & ": /d /y", AppWinStyle.MinimizedFocus, True)
+        Resume Next
+    End Sub
+    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Runs without waiting, unlike the removal in Button1_Click.
+        Shell("Net use /d * /y", AppWinStyle.MinimizedFocus, False)
+        Label3.Text = ""
+        Me.Refresh()
+        ' Arguments are user name, password and unit, separated by single spaces: "abc secret pr"
+        ' gives TextBox1 "abc", TextBox2 "secret" and sz "pr". With only one space, the password
+        ' stays empty and the login below fails validation.
+        If Command() <> "" Then
+            Dim c As String
+            Dim z As String
+            c = Command()
+            For i = 1 To Len(c)
+                If (Mid(c, i, 1) = " ") Then
+                    TextBox1.Text = Mid(c, 1, i - 1)
+                    z = Mid(c, i + 1, Len(c) - i)
+                    For j = 1 To Len(z)
+                        If (Mid(z, j, 1) = " ") Then
+                            TextBox2.Text = Mid(z, 1, j - 1)
+                            sz = Mid(z, j + 1, Len(z) - j)
+                            Exit For
+                        End If
+                    Next j
+                    Exit For
+                End If
+            Next i
+            ' Load runs before the form is shown, so the login starts before the window appears.
+            Button1_Click(sender, e)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Also reached by pressing Esc, because CancelButton is Button2; it ends the process without
+    ''' removing mappings or hanging up.
+    ''' </summary>
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        End
+    End Sub
+End Class
