@@ -61,7 +61,7 @@ Public Class Form1
         ' server is pinged.
         Shell("rasdial JallaRel " & TextBox1.Text & " " & TextBox2.Text, AppWinStyle.MinimizedFocus, False)
         System.Threading.Thread.Sleep(5000) 'Wait 5 sec
-        If My.Computer.Network.Ping("10.0.0.5") = False Then GoTo Out
+        If My.Computer.Network.Ping(My.Settings.Server) = False Then GoTo Out
         ' Used as alternative variable, because on error 'net use' is not possible
         Dim letter As String
 
@@ -73,61 +73,61 @@ Public Class Form1
         letter = "q"
         ' Only this mapping passes the credentials; the later ones name none and reuse the session
         ' this one opens to the same server.
-        Shell("Net use " & letter & ": \\10.0.0.5\teachers_eh$ /user:" & TextBox1.Text & " " & TextBox2.Text, AppWinStyle.MinimizedFocus, True)
+        Shell("Net use " & letter & ": \\" & My.Settings.Server & "\teachers_eh$ /user:" & TextBox1.Text & " " & TextBox2.Text, AppWinStyle.MinimizedFocus, True)
         ChDir(letter & ":")
-        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#teachers_eh$ /V _LabelFromReg /D " & Chr(34) & "Teachers EH" & Chr(34) & " /F", AppWinStyle.MinimizedFocus, False)
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##" & My.Settings.Server & "#teachers_eh$ /V _LabelFromReg /D " & Chr(34) & "Teachers EH" & Chr(34) & " /F", AppWinStyle.MinimizedFocus, False)
         letter = "r"
-        Shell("Net use " & letter & ":  \\10.0.0.5\teachers_mh$", AppWinStyle.MinimizedFocus, True)
+        Shell("Net use " & letter & ":  \\" & My.Settings.Server & "\teachers_mh$", AppWinStyle.MinimizedFocus, True)
         ChDir(letter & ":")
-        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#teachers_mh$ /V _LabelFromReg /D " & Chr(34) & "Teachers MH" & Chr(34) & " /F", AppWinStyle.MinimizedFocus, False)
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##" & My.Settings.Server & "#teachers_mh$ /V _LabelFromReg /D " & Chr(34) & "Teachers MH" & Chr(34) & " /F", AppWinStyle.MinimizedFocus, False)
 
         letter = "s"
-        Shell("Net use " & letter & ": \\10.0.0.5\teachers_pr$", AppWinStyle.MinimizedFocus, True)
+        Shell("Net use " & letter & ": \\" & My.Settings.Server & "\teachers_pr$", AppWinStyle.MinimizedFocus, True)
         ChDir(letter & ":")
-        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#teachers_pr$ /V _LabelFromReg /D " & Chr(34) & "Teachers PR" & Chr(34) & " /F", AppWinStyle.MinimizedFocus, False)
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##" & My.Settings.Server & "#teachers_pr$ /V _LabelFromReg /D " & Chr(34) & "Teachers PR" & Chr(34) & " /F", AppWinStyle.MinimizedFocus, False)
 
         letter = "t"
-        Shell("Net use " & letter & ":  \\10.0.0.5\teachers_all$", AppWinStyle.MinimizedFocus, True)
+        Shell("Net use " & letter & ":  \\" & My.Settings.Server & "\teachers_all$", AppWinStyle.MinimizedFocus, True)
         ChDir(letter & ":")
-        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#teachers_all$ /V _LabelFromReg /D " & Chr(34) & "Teachers All" & Chr(34) & " /F", AppWinStyle.MinimizedFocus, False)
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##" & My.Settings.Server & "#teachers_all$ /V _LabelFromReg /D " & Chr(34) & "Teachers All" & Chr(34) & " /F", AppWinStyle.MinimizedFocus, False)
 
         letter = "u"
-        Shell("Net use " & letter & ": \\10.0.0.5\home_" & t & "$\" & TextBox1.Text & "\documents", AppWinStyle.MinimizedFocus, True)
+        Shell("Net use " & letter & ": \\" & My.Settings.Server & "\home_" & t & "$\" & TextBox1.Text & "\documents", AppWinStyle.MinimizedFocus, True)
         ChDir(letter & ":")
-        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#home_" & t & "$#" & TextBox1.Text & "#documents /V _LabelFromReg /D " & TextBox1.Text & " /F", AppWinStyle.MinimizedFocus, False)
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##" & My.Settings.Server & "#home_" & t & "$#" & TextBox1.Text & "#documents /V _LabelFromReg /D " & TextBox1.Text & " /F", AppWinStyle.MinimizedFocus, False)
 
         letter = "u"
         ' Letter u is tried again on the share with "20" appended to the group name, e.g.
         ' home_eh_teachers20$.
-        Shell("Net use " & letter & ": \\10.0.0.5\home_" & t & "20$\" & TextBox1.Text & "\documents", AppWinStyle.MinimizedFocus, True)
+        Shell("Net use " & letter & ": \\" & My.Settings.Server & "\home_" & t & "20$\" & TextBox1.Text & "\documents", AppWinStyle.MinimizedFocus, True)
         ChDir(letter & ":")
-        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#home_" & t & "20$#" & TextBox1.Text & "#documents /V _LabelFromReg /D " & TextBox1.Text & " /F", AppWinStyle.MinimizedFocus, False)
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##" & My.Settings.Server & "#home_" & t & "20$#" & TextBox1.Text & "#documents /V _LabelFromReg /D " & TextBox1.Text & " /F", AppWinStyle.MinimizedFocus, False)
 
         letter = "v"
-        Shell("Net use " & letter & ":  \\10.0.0.5\all", AppWinStyle.MinimizedFocus, True)
+        Shell("Net use " & letter & ":  \\" & My.Settings.Server & "\all", AppWinStyle.MinimizedFocus, True)
         ChDir(letter & ":")
-        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#all /V _LabelFromReg /D Alle /F", AppWinStyle.MinimizedFocus, False)
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##" & My.Settings.Server & "#all /V _LabelFromReg /D Alle /F", AppWinStyle.MinimizedFocus, False)
 
         letter = "w"
-        Shell("Net use " & letter & ": \\10.0.0.5\classes_" & c & "$", AppWinStyle.MinimizedFocus, True)
+        Shell("Net use " & letter & ": \\" & My.Settings.Server & "\classes_" & c & "$", AppWinStyle.MinimizedFocus, True)
         ChDir(letter & ":")
-        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#classes_" & c & "$ /V _LabelFromReg /D Klassen /F", AppWinStyle.MinimizedFocus, False)
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##" & My.Settings.Server & "#classes_" & c & "$ /V _LabelFromReg /D Klassen /F", AppWinStyle.MinimizedFocus, False)
 
         letter = "x"
-        Shell("Net use " & letter & ":  \\10.0.0.5\groups$", AppWinStyle.MinimizedFocus, True)
+        Shell("Net use " & letter & ":  \\" & My.Settings.Server & "\groups$", AppWinStyle.MinimizedFocus, True)
         ChDir(letter & ":")
-        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#groups$ /V _LabelFromReg /D Gruppen /F", AppWinStyle.MinimizedFocus, False)
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##" & My.Settings.Server & "#groups$ /V _LabelFromReg /D Gruppen /F", AppWinStyle.MinimizedFocus, False)
 
         letter = "y"
-        Shell("Net use " & letter & ": \\10.0.0.5\software", AppWinStyle.MinimizedFocus, True)
+        Shell("Net use " & letter & ": \\" & My.Settings.Server & "\software", AppWinStyle.MinimizedFocus, True)
         ChDir(letter & ":")
-        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#software /V _LabelFromReg /D Software /F", AppWinStyle.MinimizedFocus, False)
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##" & My.Settings.Server & "#software /V _LabelFromReg /D Software /F", AppWinStyle.MinimizedFocus, False)
 
 
         letter = "z"
-        Shell("Net use " & letter & ":  \\10.0.0.5\support$", AppWinStyle.MinimizedFocus, True)
+        Shell("Net use " & letter & ":  \\" & My.Settings.Server & "\support$", AppWinStyle.MinimizedFocus, True)
         ChDir(letter & ":")
-        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##10.0.0.5#support$ /V _LabelFromReg /D Support /F", AppWinStyle.MinimizedFocus, False)
+        Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##" & My.Settings.Server & "#support$ /V _LabelFromReg /D Support /F", AppWinStyle.MinimizedFocus, False)
 
 
         ' Switches the button so that its next click takes the logout branch.
