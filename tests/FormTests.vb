@@ -5,7 +5,7 @@ Public Class FormTests
 
     Const Title As String = "VPN-Anmeldung ZENRITIX"
     Const BadInput As String = "Fehlerhafte Eingabe oder Verbindungsproblem --> nochmals versuchen"
-    Shared ReadOnly Root As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../.."))
+    Shared ReadOnly Stubs As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs"))
     ReadOnly Home As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     ReadOnly Run As String = Path.Combine(Home, "run")
     ReadOnly StartDirectory As String = Environment.CurrentDirectory
@@ -13,8 +13,8 @@ Public Class FormTests
     Public Sub New()
         Directory.CreateDirectory(Run)
         Environment.SetEnvironmentVariable("STUBS_HOME", Home)
-        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(Root) Then
-            Environment.SetEnvironmentVariable("PATH", Path.Combine(Root, "stubs") & ":" & Environment.GetEnvironmentVariable("PATH"))
+        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(Stubs & ":") Then
+            Environment.SetEnvironmentVariable("PATH", Stubs & ":" & Environment.GetEnvironmentVariable("PATH"))
         End If
     End Sub
 
