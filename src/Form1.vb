@@ -24,7 +24,7 @@ Public Class Form1
 
         ' Empty fields are rejected, and so is a user name whose third character is "-".
         If TextBox1.Text = "" Or TextBox2.Text = "" Or Mid(TextBox1.Text, 3, 1) = "-" Then GoTo Out
-        ' Both values are pasted into space-separated command lines, and Form1_Load also splits
+        ' Both values are pasted into space-separated command lines or prompts, and Form1_Load splits
         ' its arguments on spaces, so spaces and double quotes are refused.
         If InStr(TextBox1.Text, " ") > 0 Or InStr(TextBox2.Text, " ") > 0 Or InStr(TextBox1.Text, Chr(34)) > 0 Or InStr(TextBox2.Text, Chr(34)) > 0 Then GoTo Out
         If sz = "eh" Then RadioButton1.Checked = True
@@ -59,7 +59,7 @@ Public Class Form1
         On Error GoTo Out  ' Configures error handler.
         ' rasdial runs without waiting, so the fixed five-second sleep gives it time before the
         ' server is pinged.
-        Shell("rasdial JallaRel " & TextBox1.Text & " " & TextBox2.Text, AppWinStyle.MinimizedFocus, False)
+        StartWithPassword("rasdial", "JallaRel " & TextBox1.Text & " *")
         System.Threading.Thread.Sleep(5000) 'Wait 5 sec
         If My.Computer.Network.Ping(My.Settings.Server) = False Then GoTo Out
         ' Used as alternative variable, because on error 'net use' is not possible
@@ -73,7 +73,7 @@ Public Class Form1
         letter = "q"
         ' Only this mapping passes the credentials; the later ones name none and reuse the session
         ' this one opens to the same server.
-        Shell("Net use " & letter & ": \\" & My.Settings.Server & "\teachers_eh$ /user:" & TextBox1.Text & " " & TextBox2.Text, AppWinStyle.MinimizedFocus, True)
+        StartWithPassword("Net", "use " & letter & ": \\" & My.Settings.Server & "\teachers_eh$ /user:" & TextBox1.Text & " *").WaitForExit()
         ChDir(letter & ":")
         Shell("reg.exe ADD HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\MountPoints2\##" & My.Settings.Server & "#teachers_eh$ /V _LabelFromReg /D " & Chr(34) & "Teachers EH" & Chr(34) & " /F", AppWinStyle.MinimizedFocus, False)
         letter = "r"
@@ -151,6 +151,18 @@ Out1:
         Shell("net use " & letter & ": /d /y", AppWinStyle.MinimizedFocus, True)
         Resume Next
     End Sub
+
+    ''' <summary>
+    ''' Starts a command whose password argument is "*" and types the password at its prompt, so
+    ''' that the password stands on no command line, where other processes could read it.
+    ''' </summary>
+    Private Function StartWithPassword(ByVal file As String, ByVal arguments As String) As Process
+        ' Mono splits the arguments as a Unix shell does, where a backslash or a quote is special.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then arguments = arguments.Replace("\", "\\").Replace("'", "\'")
+        StartWithPassword = Process.Start(New ProcessStartInfo(file, arguments) With {.UseShellExecute = False, .RedirectStandardInput = True, .WindowStyle = ProcessWindowStyle.Minimized})
+        StartWithPassword.StandardInput.WriteLine(TextBox2.Text)
+        StartWithPassword.StandardInput.Close()
+    End Function
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Runs without waiting, unlike the removal in Button1_Click.
         Shell("Net use /d * /y", AppWinStyle.MinimizedFocus, False)

@@ -90,7 +90,13 @@ Public Class FormTests
     <Fact>
     Public Sub LoginMapsTheSharesWithLabelsDialsAndTurnsTheButtonToLogout()
         Serve("eh_teachers", "abc")
+        ' Each stand-in, being a bash script, writes its command line, which other processes can read.
+        IO.File.WriteAllText(Path.Combine(Home, "commands.sh"), "echo ""$0 $*"" >> ""$STUBS_HOME/commands""" & vbLf)
+        Environment.SetEnvironmentVariable("BASH_ENV", Path.Combine(Home, "commands.sh"))
         Dim form = LogIn("abc", "secret", "EH")
+        Environment.SetEnvironmentVariable("BASH_ENV", Nothing)
+        Assert.Contains("rasdial JallaRel abc", State("commands"))
+        Assert.DoesNotContain("secret", State("commands"))
         Assert.Equal("q: \\127.0.0.1\teachers_eh$ abc" & vbLf & "r: \\127.0.0.1\teachers_mh$ -" & vbLf & "s: \\127.0.0.1\teachers_pr$ -" & vbLf & "t: \\127.0.0.1\teachers_all$ -" & vbLf &
                      "u: \\127.0.0.1\home_eh_teachers$\abc\documents -" & vbLf & "v: \\127.0.0.1\all -" & vbLf & "w: \\127.0.0.1\classes_eh$ -" & vbLf &
                      "x: \\127.0.0.1\groups$ -" & vbLf & "y: \\127.0.0.1\software -" & vbLf & "z: \\127.0.0.1\support$ -" & vbLf, Mappings())
