@@ -2,14 +2,14 @@
 ' password and unit, then dials the VPN entry with rasdial and pings the server. It then maps a
 ' fixed set of drive letters and writes an Explorer label for each one. Form1_Load first clears
 ' all drive mappings; when the program gets command-line arguments, it fills the fields and the
-' shared sz value from them and runs the same click handler at once. After a login, Button1 reads
+' shared unit value from them and runs the same click handler at once. After a login, Button1 reads
 ' "Logout", and its next click removes the mappings, hangs up the entry and ends the process.
 Public Class Form1
     ''' <summary>
     ''' Unit code from the third command-line argument. "eh", "mh", "pr" or "diverse" preselects the
     ''' matching radio button in Button1_Click; any other value leaves the user's choice alone.
     ''' </summary>
-    Dim sz As String
+    Dim unit As String
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim t As String
@@ -27,10 +27,10 @@ Public Class Form1
         ' Both values are pasted into space-separated command lines or prompts, and Form1_Load splits
         ' its arguments on spaces, so spaces and double quotes are refused.
         If InStr(TextBox1.Text, " ") > 0 Or InStr(TextBox2.Text, " ") > 0 Or InStr(TextBox1.Text, Chr(34)) > 0 Or InStr(TextBox2.Text, Chr(34)) > 0 Then GoTo Out
-        If sz = "eh" Then RadioButton1.Checked = True
-        If sz = "mh" Then RadioButton2.Checked = True
-        If sz = "pr" Then RadioButton3.Checked = True
-        If sz = "diverse" Then RadioButton4.Checked = True
+        If unit = "eh" Then RadioButton1.Checked = True
+        If unit = "mh" Then RadioButton2.Checked = True
+        If unit = "pr" Then RadioButton3.Checked = True
+        If unit = "diverse" Then RadioButton4.Checked = True
         If RadioButton1.Checked = False And RadioButton2.Checked = False And RadioButton3.Checked = False And RadioButton4.Checked = False Then GoTo Out
 
         ' t names the home share group and c, its first two letters, names the classes share. For
@@ -169,7 +169,7 @@ Out1:
         Label3.Text = ""
         Me.Refresh()
         ' Arguments are user name, password and unit, separated by single spaces: "abc secret pr"
-        ' gives TextBox1 "abc", TextBox2 "secret" and sz "pr". With only one space, the password
+        ' gives TextBox1 "abc", TextBox2 "secret" and unit "pr". With only one space, the password
         ' stays empty and the login below fails validation.
         If Command() <> "" Then
             Dim c As String
@@ -182,7 +182,7 @@ Out1:
                     For j = 1 To Len(z)
                         If (Mid(z, j, 1) = " ") Then
                             TextBox2.Text = Mid(z, 1, j - 1)
-                            sz = Mid(z, j + 1, Len(z) - j)
+                            unit = Mid(z, j + 1, Len(z) - j)
                             Exit For
                         End If
                     Next j
