@@ -173,16 +173,16 @@ Out1:
         ' stays empty and the login below fails validation.
         If Command() <> "" Then
             Dim c As String
-            Dim z As String
+            Dim passwordAndUnit As String
             c = Command()
             For i = 1 To Len(c)
                 If (Mid(c, i, 1) = " ") Then
                     TextBox1.Text = Mid(c, 1, i - 1)
-                    z = Mid(c, i + 1, Len(c) - i)
-                    For j = 1 To Len(z)
-                        If (Mid(z, j, 1) = " ") Then
-                            TextBox2.Text = Mid(z, 1, j - 1)
-                            unit = Mid(z, j + 1, Len(z) - j)
+                    passwordAndUnit = Mid(c, i + 1, Len(c) - i)
+                    For j = 1 To Len(passwordAndUnit)
+                        If (Mid(passwordAndUnit, j, 1) = " ") Then
+                            TextBox2.Text = Mid(passwordAndUnit, 1, j - 1)
+                            unit = Mid(passwordAndUnit, j + 1, Len(passwordAndUnit) - j)
                             Exit For
                         End If
                     Next j
